@@ -1,0 +1,43 @@
+Namespace My.Resources
+
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Private resourceCulture As Global.System.Globalization.CultureInfo
+
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("TordaVia.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property Wallpaper1() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Wallpaper1", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Wallpaper2() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Wallpaper2", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Wallpaper3() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Wallpaper3", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
