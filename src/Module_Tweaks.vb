@@ -224,7 +224,7 @@ Module Module_Tweaks
         proc.Start()
 
         ShowMessage(" Operation completed succesfully." & vbCrLf & vbCrLf _
-                  & " Now the lock screen at logon is disabled.")
+                  & " The icon cache is cleared.")
     End Sub
 
 End Module
