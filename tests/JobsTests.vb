@@ -41,17 +41,13 @@ Public Class JobsTests
     <Fact>
     Public Sub Settings_LoadSkipsAnOutOfRangeValueAndTriggersNoHandler()
         IO.File.WriteAllLines(IniFile, {"BreakMinutes=          0", "StartAuto=             True"})
-        Dim here = Environment.CurrentDirectory
-        Environment.CurrentDirectory = IO.Path.GetTempPath()
-        Try
-            Dim f = StartForm1(keepSettings:=True)
-            Assert.Equal(60D, f.nud_BreakMinutes.Value)
-            Assert.True(f.chk_StartAutomatically.Checked)
-            Assert.False(IO.File.Exists("TordaVia.lnk"))
-            f.Close()
-        Finally
-            Environment.CurrentDirectory = here
-        End Try
+        InRootFolder(Sub()
+                         Dim f = StartForm1(keepSettings:=True)
+                         Assert.Equal(60D, f.nud_BreakMinutes.Value)
+                         Assert.True(f.chk_StartAutomatically.Checked)
+                         Assert.False(IO.File.Exists("/TordaVia.lnk"))
+                         f.Close()
+                     End Sub)
     End Sub
 
     <Fact>
@@ -66,20 +62,14 @@ Public Class JobsTests
 
     <Fact>
     Public Sub StartAutomatically_CreatesTheShortcutAndRemovesItByProductName()
-        ' SpecialFolder.Startup is empty here, so both paths meet in the root folder.
-        Dim here = Environment.CurrentDirectory
-        Environment.CurrentDirectory = "/"
-        Dim shortcut = "/TordaVia.lnk"
-        Try
-            Dim f = StartForm1()
-            f.chk_StartAutomatically.Checked = True
-            Assert.Contains("TargetPath=" & Application.ExecutablePath, IO.File.ReadAllText(shortcut))
-            f.chk_StartAutomatically.Checked = False
-            Assert.False(IO.File.Exists(shortcut))
-            f.Close()
-        Finally
-            Environment.CurrentDirectory = here
-        End Try
+        InRootFolder(Sub()
+                         Dim f = StartForm1()
+                         f.chk_StartAutomatically.Checked = True
+                         Assert.Contains("TargetPath=" & Application.ExecutablePath, IO.File.ReadAllText("/TordaVia.lnk"))
+                         f.chk_StartAutomatically.Checked = False
+                         Assert.False(IO.File.Exists("/TordaVia.lnk"))
+                         f.Close()
+                     End Sub)
     End Sub
 
     <Fact>

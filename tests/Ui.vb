@@ -28,6 +28,20 @@ Friend Module Ui
         Loop While sw.ElapsedMilliseconds < ms
     End Sub
 
+    ''' <summary>
+    ''' Runs action from the root folder: SpecialFolder.Startup is empty here, so the shortcut that
+    ''' is created and the one that is removed both lead there.
+    ''' </summary>
+    Friend Sub InRootFolder(action As Action)
+        Dim here = Environment.CurrentDirectory
+        Environment.CurrentDirectory = "/"
+        Try
+            action()
+        Finally
+            Environment.CurrentDirectory = here
+        End Try
+    End Sub
+
     ''' <summary>Answers each message box that action opens with reply; returns their texts.</summary>
     Friend Function Answering(reply As DialogResult, action As Action) As List(Of String)
         Dim texts As New List(Of String)
