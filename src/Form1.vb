@@ -27,6 +27,7 @@ Public Class Form1
                 Case "DisableAcrylicBackground" : DisableAcrylicBackground()
                 Case "DisableLockScreen" : DisableLockScreen()
                 Case "ResetSerialPortNumbers" : ResetSerialPortNumbers()
+                Case "DeleteDesktoptIconFiles" : DeleteDesktoptIconFiles()
             End Select
         Next
     End Sub

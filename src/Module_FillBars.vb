@@ -58,6 +58,11 @@ Module Module_FillBars
         ' Drawn after the tail erase so the label is not painted over; Str adds a leading space
         ' and Int truncates, so 99.9 shows " 99%".
         g.DrawString(Str(Int(PercentualCPU)) + "%", oFont, Drawing.Brushes.Black, CInt(pbox.Width / 2 - 17), -2)
+        g.Dispose()
+        oFont.Dispose()
+        b.Dispose()
+        BrushLinear.Dispose()
+        BrushLinear2.Dispose()
         '-----------------------------------------------------------------------------------------------------
         pbox.Refresh()
 

@@ -26,8 +26,8 @@ Module Module_RestartAsAdministrator
     '
     ' ====================================================================================================
     Friend Function EnsureAdminPrivileges() As Boolean
-        ' Returns True when already elevated and False only when the user declines; accepting
-        ' never returns, because the process ends.
+        ' Returns True when already elevated and False when the user declines or cancels the
+        ' system elevation prompt; accepting both prompts never returns, because the process ends.
         If Not IsAdministrator() Then
             If Not CallUserPermission() Then Return False
         End If
@@ -43,7 +43,12 @@ Module Module_RestartAsAdministrator
             ' without the usual form closing.
             Save_INI()
             Form1.HideTrayIcon()
-            RestartAsAdministrator()
+            Try
+                RestartAsAdministrator()
+            Catch ex As System.ComponentModel.Win32Exception ' the system elevation prompt was cancelled
+                Form1.nfy_TrayIcon.Visible = True
+                Return False
+            End Try
             Return True ' NOT reached because of "End" in "RestartAsAdministrator"
         End If
         Return False

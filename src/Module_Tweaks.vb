@@ -16,7 +16,7 @@ Module Module_Tweaks
     ''' share one entry point.
     ''' </summary>
     <DllImport("user32", CharSet:=CharSet.Auto, SetLastError:=True)>
-    Private Function SystemParametersInfo(uAction As Integer, uParam As Integer, ByRef lpvParam As Integer, fuWinIni As Integer) As Integer
+    Private Function SystemParametersInfo(uAction As Integer, uParam As Integer, lpvParam As Integer, fuWinIni As Integer) As Integer
     End Function
 
     Const SPI_SETWINARRANGING As Integer = &H83
@@ -204,6 +204,7 @@ Module Module_Tweaks
 
 
     Friend Sub DeleteDesktoptIconFiles()
+        RestartArguments = "DeleteDesktoptIconFiles"
         If EnsureAdminPrivileges() = False Then Exit Sub
 
         ' to do this action explorer must be not running, but to restart it with admin privileges, it must run

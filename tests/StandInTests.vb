@@ -56,6 +56,7 @@ Public Class StandInTests
         Assert.Contains("cmd.exe /c taskkill /f /im explorer.exe && cd %homepath%", report)
         Assert.Contains("Explorer && del iconcache* && explorer.exe", report)
         Assert.Contains("The icon cache is cleared.", texts.Single())
+        Assert.Equal("DeleteDesktoptIconFiles", RestartArguments)
         f.Close()
     End Sub
 
