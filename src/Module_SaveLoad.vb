@@ -157,16 +157,16 @@ Module Module_SaveLoad
             sw.WriteLine("===========================================")
 
             ' Only the position is stored, not the size.
-            Dim rect = Module_SaveLoad.GetFormRectangle(Form1)
-            sw.WriteLine(Module_SaveLoad.TabString("Form1_Top", rect.Top))
-            sw.WriteLine(Module_SaveLoad.TabString("Form1_Left", rect.Left))
+            Dim rect = GetFormRectangle(Form1)
+            sw.WriteLine(TabString("Form1_Top", rect.Top))
+            sw.WriteLine(TabString("Form1_Left", rect.Left))
 
-            sw.WriteLine(Module_SaveLoad.TabString("StartAuto", Form1.chk_StartAutomatically.Checked))
-            sw.WriteLine(Module_SaveLoad.TabString("ShowCpuUsage", Form1.chk_ShowCpuUsage.Checked))
-            sw.WriteLine(Module_SaveLoad.TabString("EnableClosingMessage", Form1.chk_EnableClosingMessage.Checked))
-            sw.WriteLine(Module_SaveLoad.TabString("RemindToBreak", Form1.chk_RemindToBreak.Checked))
+            sw.WriteLine(TabString("StartAuto", Form1.chk_StartAutomatically.Checked))
+            sw.WriteLine(TabString("ShowCpuUsage", Form1.chk_ShowCpuUsage.Checked))
+            sw.WriteLine(TabString("EnableClosingMessage", Form1.chk_EnableClosingMessage.Checked))
+            sw.WriteLine(TabString("RemindToBreak", Form1.chk_RemindToBreak.Checked))
             ' The Decimal value goes through the Double overload, formatted with GCI.
-            sw.WriteLine(Module_SaveLoad.TabString("BreakMinutes", Form1.nud_BreakMinutes.Value))
+            sw.WriteLine(TabString("BreakMinutes", Form1.nud_BreakMinutes.Value))
 
 
         Catch
@@ -212,7 +212,7 @@ Module Module_SaveLoad
 
         ' The position is clamped after loading, so a position saved on a screen that is no longer
         ' attached is pulled back into view.
-        Module_SaveLoad.LimitFormPosition(Form1)
+        LimitFormPosition(Form1)
 
     End Sub
 
