@@ -17,10 +17,9 @@ Module Module_NetworkInfo
         Dim result As String = ""
 
         Try
-            Dim myWebClient As New MyWebClient
             ' Any failure is swallowed and yields an empty string; a reply is returned as
             ' received, without trimming or checking.
-            result = myWebClient.DownloadString(url)
+            result = New MyWebClient().DownloadString(url)
 
         Catch
         End Try

@@ -40,8 +40,7 @@ Module Module_SaveLoad
     ''' </summary>
     Dim SB As Rectangle
     Private Sub GetMaxScreenBounds()
-        Dim Screens() = Screen.AllScreens
-        For Each s As Screen In Screens
+        For Each s As Screen In Screen.AllScreens
             SB = Rectangle.Union(SB, s.WorkingArea)
         Next
     End Sub

@@ -123,8 +123,7 @@ Module Module_Tweaks
     End Sub
 
     Private Sub RestartExplorer()
-        Dim AllProcess = Process.GetProcesses()
-        For Each P As Process In AllProcess
+        For Each P As Process In Process.GetProcesses()
             ' The name check comes first, so MainModule is read only for processes named explorer.
             If P.ProcessName.ToLower <> "explorer" Then Continue For
             If P.MainModule.ModuleName.ToLower.Contains("explorer.exe") Then P.Kill()
